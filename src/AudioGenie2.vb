@@ -1576,4 +1576,126 @@ Partial Public Class AudioGenie2
 
 #End Region
 
+#Region "OGG..."
+
+    Public Function OGGSaveChanges() As Boolean
+        Return CBool(OGGSaveChangesW())
+    End Function
+
+    Public Property OGGAlbum() As String
+        Get
+            Return GetOGGAlbumW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetOGGAlbumW(Value)
+        End Set
+    End Property
+    Public Property OGGArtist() As String
+        Get
+            Return GetOGGArtistW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetOGGArtistW(Value)
+        End Set
+    End Property
+    Public Property OGGComment() As String
+        Get
+            Return GetOGGCommentW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetOGGCommentW(Value)
+        End Set
+    End Property
+    Public Property OGGDate() As String
+        Get
+            Return GetOGGDateW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetOGGDateW(Value)
+        End Set
+    End Property
+    Public Property OGGGenre() As String
+        Get
+            Return GetOGGGenreW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetOGGGenreW(Value)
+        End Set
+    End Property
+    Public Property OGGTitle() As String
+        Get
+            Return GetOGGTitleW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetOGGTitleW(Value)
+        End Set
+    End Property
+
+#End Region
+
+#Region "WMA..."
+
+    Public Function WMASaveChanges() As Boolean
+        Return CBool(WMASaveChangesW())
+    End Function
+
+    Public Property WMAAlbum() As String
+        Get
+            Return GetWMAAlbumW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMAAlbumW(Value)
+        End Set
+    End Property
+    Public Property WMAArtist() As String
+        Get
+            Return GetWMAArtistW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMAArtistW(Value)
+        End Set
+    End Property
+    Public Property WMABeatsPerMinute() As String
+        Get
+            Return GetWMABeatsPerMinuteW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMABeatsPerMinuteW(Value)
+        End Set
+    End Property
+    Public Property WMAComment() As String
+        Get
+            Return GetWMACommentW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMACommentW(Value)
+        End Set
+    End Property
+    Public Property WMAGenre() As String
+        Get
+            Return GetWMAGenreW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMAGenreW(Value)
+        End Set
+    End Property
+    Public Property WMATitle() As String
+        Get
+            Return GetWMATitleW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMATitleW(Value)
+        End Set
+    End Property
+    Public Property WMAYear() As String
+        Get
+            Return GetWMAYearW().ToString
+        End Get
+        Set(ByVal Value As String)
+            SetWMAYearW(Value)
+        End Set
+    End Property
+
+#End Region
+
 End Class
