@@ -1,6 +1,9 @@
 Public Class VDJ2tagsMain
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' Each run opens the log, which Read_XML_5_T closes at its end. Output mode overwrites any
+        ' earlier log; Print writes to file number 200.
+        If My.Settings.CreateLog = True Then FileOpen(200, "C:\VDJDBManagerLog.txt", OpenMode.Output)
         If My.Settings.CreateLog = True Then Print(200, "VirtualDj DB XML File selected: " & XMLFileToProcess & vbCrLf)
         ' Both buttons stay disabled during the run; Write Tags then stays off until another
         ' database is picked.
@@ -32,10 +35,5 @@ Public Class VDJ2tagsMain
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Me.Close()
-    End Sub
-
-    Private Sub VDJ2tagsMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Output mode overwrites any earlier log; Print writes to file number 200.
-        If My.Settings.CreateLog = True Then FileOpen(200, "C:\VDJDBManagerLog.txt", OpenMode.Output)
     End Sub
 End Class

@@ -233,8 +233,8 @@ Module VDJDB2TAGS
     ''' </summary>
     Public Sub Read_XML_5_T()
 
-        ' Input uses file number 100. Log output goes to file number 200, which must already be
-        ' open whenever CreateLog is set. This routine closes it at the end.
+        ' Input uses file number 100. Log output goes to file number 200, which the Write Tags
+        ' button opens before each run whenever CreateLog is set. This routine closes it at the end.
         FileOpen(100, XMLFileToProcess, OpenMode.Input)
 
         If My.Settings.CreateLog = True Then Print(200, "VirtualDj DB XML File Opened Successfully!" & vbCrLf & vbCrLf)
