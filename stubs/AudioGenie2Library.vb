@@ -134,7 +134,7 @@ Module AudioGenie2Library
                     CopyTag(source, target.GetTag(family, True))
                 End If
             Next
-            DropNewEmptyTags(target)
+            DropMadeTags(target, families)
             target.Save()
             If sameFile Then
                 For Each family As TagLib.TagTypes In TagFamilies
@@ -182,18 +182,15 @@ Module AudioGenie2Library
         End If
     End Sub
 
-    ' TagLibSharp makes empty ID3v1 and ID3v2 tags for an MPEG file; they stay off the disk.
-    Private Sub DropNewEmptyTags(ByVal file As TagLib.File)
-        For Each family As TagLib.TagTypes In TagFamilies
-            Dim tag As TagLib.Tag = file.GetTag(family, False)
-            If tag IsNot Nothing AndAlso tag.IsEmpty AndAlso (file.TagTypesOnDisk And family) = TagLib.TagTypes.None Then file.RemoveTags(family)
-        Next
+    ' TagLibSharp gives an MPEG file the ID3v1 or ID3v2 tag it lacks, a copy of the other; such a
+    ' tag stays off the disk unless its family is written.
+    Private Sub DropMadeTags(ByVal file As TagLib.File, ByVal families As TagLib.TagTypes)
+        file.RemoveTags(file.TagTypes And Not (file.TagTypesOnDisk Or families))
     End Sub
 
     Public Function AUDIOSaveChangesW() As Int32
         If current Is Nothing Then Return 0
         Try
-            DropNewEmptyTags(current)
             current.Save()
             Return 1
         Catch ex As Exception
