@@ -993,6 +993,7 @@ Module AudioGenie2Library
 
 #Region "ID3V2 text and URL frames"
 
+    ' Year and RecordingTime are both TDRC, the frame that ID3v2.4 and TagLibSharp take a year from.
     Public Function GetID3V2AlbumW() As String
         Return GetId3Text("TALB")
     End Function
