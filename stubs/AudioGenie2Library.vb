@@ -19,11 +19,14 @@ Module AudioGenie2Library
 
 #Region "Current file, saves and errors"
 
-    Public Function AUDIOAnalyzeFileW(ByVal fileName As String) As Short
-        ' ID3v2.4 keeps each text frame as it is set; TagLibSharp folds a 2.3 tag's TYER, TDAT and
-        ' TIME into TDRC when it reads one.
+    ' ID3v2.4 keeps each text frame as it is set; TagLibSharp folds a 2.3 tag's TYER, TDAT and TIME
+    ' into TDRC when it reads one.
+    Sub New()
         TagLib.Id3v2.Tag.DefaultVersion = 4
         TagLib.Id3v2.Tag.ForceDefaultVersion = True
+    End Sub
+
+    Public Function AUDIOAnalyzeFileW(ByVal fileName As String) As Short
         current = Nothing
         currentFormat = AudioFormatID.UNKNOWN
         lastFile = fileName
@@ -847,12 +850,12 @@ Module AudioGenie2Library
             KeepError(ex)
             Return 0
         End Try
-        frame.Type = CType(pictureType, TagLib.PictureType)
-        frame.Description = description
-        Return PutId3Frame("APIC", index, frame)
+        Return PutPicture(frame, description, index, pictureType)
     End Function
     Public Function ID3V2SetPictureArrayW(ByVal byteArray As Byte(), ByVal description As String, ByVal index As Short, ByVal pictureType As Short) As Int32
-        Dim frame As New TagLib.Id3v2.AttachmentFrame(New TagLib.Picture(New TagLib.ByteVector(byteArray)))
+        Return PutPicture(New TagLib.Id3v2.AttachmentFrame(New TagLib.Picture(New TagLib.ByteVector(byteArray))), description, index, pictureType)
+    End Function
+    Private Function PutPicture(ByVal frame As TagLib.Id3v2.AttachmentFrame, ByVal description As String, ByVal index As Short, ByVal pictureType As Short) As Int32
         frame.Type = CType(pictureType, TagLib.PictureType)
         frame.Description = description
         Return PutId3Frame("APIC", index, frame)
