@@ -176,7 +176,6 @@ Module AudioGenie2Library
             into.Title = asf.Title
             into.Performers = asf.Performers
             into.Copyright = asf.Copyright
-            into.Comment = asf.Comment
             For Each descriptor As TagLib.Asf.ContentDescriptor In asf
                 into.AddDescriptor(descriptor)
             Next

@@ -28,7 +28,9 @@ Public Class WriteTagsTests
             Assert.Equal("132.30", DirectCast(mp3.GetTag(TagLib.TagTypes.Id3v2), TagLib.Id3v2.Tag).GetTextAsString("TBPM"))
         End Using
         Using wma As TagLib.File = TagLib.File.Create(Path.Combine(folder, "sample.wma"))
-            Assert.Equal("132.30", DirectCast(wma.GetTag(TagLib.TagTypes.Asf), TagLib.Asf.Tag).GetDescriptorString("WM/BeatsPerMinute"))
+            Dim asf As TagLib.Asf.Tag = DirectCast(wma.GetTag(TagLib.TagTypes.Asf), TagLib.Asf.Tag)
+            Assert.Equal("132.30", asf.GetDescriptorString("WM/BeatsPerMinute"))
+            Assert.Single(asf.GetDescriptors("WM/Text"))
         End Using
         Assert.False(File.Exists(Path.Combine(folder, "missing.mp3")))
         Assert.Equal(File.ReadAllBytes(CopySample(folder, "sample.mp3", "unchanged.mp3")), File.ReadAllBytes(Path.Combine(folder, "notes.txt")))
