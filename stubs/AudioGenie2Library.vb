@@ -20,10 +20,11 @@ Module AudioGenie2Library
 #Region "Current file, saves and errors"
 
     ' ID3v2.4 keeps each text frame as it is set; TagLibSharp folds a 2.3 tag's TYER, TDAT and TIME
-    ' into TDRC when it reads one.
+    ' into TDRC when it reads one. A user URL frame is read as its raw fields (see the ID3V2 region).
     Sub New()
         TagLib.Id3v2.Tag.DefaultVersion = 4
         TagLib.Id3v2.Tag.ForceDefaultVersion = True
+        TagLib.Id3v2.FrameFactory.AddFrameCreator(AddressOf RawUserUrlFrame)
     End Sub
 
     Public Function AUDIOAnalyzeFileW(ByVal fileName As String) As Short
@@ -744,17 +745,49 @@ Module AudioGenie2Library
         DeleteId3Frames("TXXX")
     End Sub
 
+    ' TagLibSharp renders WXXX as one joined text field, so the user URL frames are kept as their raw
+    ' fields, laid out as ID3v2 defines them: the text encoding byte, the description in that
+    ' encoding and its terminator, then the URL in Latin-1.
+    Private Function RawUserUrlFrame(ByVal data As TagLib.ByteVector, ByVal offset As Integer, ByVal header As TagLib.Id3v2.FrameHeader, ByVal version As Byte) As TagLib.Id3v2.Frame
+        If header.FrameId.ToString() <> "WXXX" Then Return Nothing
+        Return New TagLib.Id3v2.UnknownFrame(data.Mid(offset), version)
+    End Function
+    ' The description, or the URL, which some tools end with a terminator too.
+    Private Function UserUrlField(ByVal index As Short, ByVal url As Boolean) As String
+        Dim frame As TagLib.Id3v2.UnknownFrame = Id3Frame(Of TagLib.Id3v2.UnknownFrame)("WXXX", index)
+        If frame Is Nothing OrElse frame.Data.Count = 0 Then Return ""
+        Dim data As TagLib.ByteVector = frame.Data
+        Dim encoding As TagLib.StringType = CType(data(0), TagLib.StringType)
+        Dim starts As Integer = 1
+        If url Then
+            starts = FieldEnd(data, 1, encoding) + TagLib.ByteVector.TextDelimiter(encoding).Count
+            encoding = TagLib.StringType.Latin1
+        End If
+        starts = Math.Min(starts, data.Count)
+        Return data.ToString(encoding, starts, FieldEnd(data, starts, encoding) - starts)
+    End Function
+    Private Function FieldEnd(ByVal data As TagLib.ByteVector, ByVal starts As Integer, ByVal encoding As TagLib.StringType) As Integer
+        Dim delimiter As TagLib.ByteVector = TagLib.ByteVector.TextDelimiter(encoding)
+        Dim ends As Integer = data.Find(delimiter, starts, delimiter.Count)
+        Return If(ends < 0, data.Count, ends)
+    End Function
+
     Public Function ID3V2GetUserURLsW() As Short
-        Return CShort(Id3Frames(Of TagLib.Id3v2.UserUrlLinkFrame)("WXXX").Count)
+        Return CShort(Id3Frames(Of TagLib.Id3v2.UnknownFrame)("WXXX").Count)
     End Function
     Public Function ID3V2GetUserURLW(ByVal index As Short) As String
-        Return FrameText(Of TagLib.Id3v2.UserUrlLinkFrame)("WXXX", index, Function(f) String.Join(";", f.Text))
+        Return UserUrlField(index, True)
     End Function
     Public Function ID3V2GetUserURLDescriptionW(ByVal index As Short) As String
-        Return FrameText(Of TagLib.Id3v2.UserUrlLinkFrame)("WXXX", index, Function(f) f.Description)
+        Return UserUrlField(index, False)
     End Function
     Public Function ID3V2SetUserURLW(ByVal index As Short, ByVal description As String, ByVal text As String) As Int32
-        Return PutId3Frame("WXXX", index, New TagLib.Id3v2.UserUrlLinkFrame(description) With {.Text = {text}})
+        Dim encoding As TagLib.StringType = TagLib.Id3v2.Tag.DefaultEncoding
+        Dim data As New TagLib.ByteVector(New Byte() {CByte(encoding)})
+        data.Add(TagLib.ByteVector.FromString(description, encoding))
+        data.Add(TagLib.ByteVector.TextDelimiter(encoding))
+        data.Add(TagLib.ByteVector.FromString(text, TagLib.StringType.Latin1))
+        Return PutId3Frame("WXXX", index, New TagLib.Id3v2.UnknownFrame("WXXX", data))
     End Function
     Public Sub ID3V2DeleteUserURLsW()
         DeleteId3Frames("WXXX")
