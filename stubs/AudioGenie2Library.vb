@@ -753,10 +753,8 @@ Module AudioGenie2Library
         Return New TagLib.Id3v2.UnknownFrame(data.Mid(offset), version)
     End Function
     ' The description, or the URL, which some tools end with a terminator too.
-    Private Function UserUrlField(ByVal index As Short, ByVal url As Boolean) As String
-        Dim frame As TagLib.Id3v2.UnknownFrame = Id3Frame(Of TagLib.Id3v2.UnknownFrame)("WXXX", index)
-        If frame Is Nothing OrElse frame.Data.Count = 0 Then Return ""
-        Dim data As TagLib.ByteVector = frame.Data
+    Private Function UserUrlField(ByVal data As TagLib.ByteVector, ByVal url As Boolean) As String
+        If data.Count = 0 Then Return ""
         Dim encoding As TagLib.StringType = CType(data(0), TagLib.StringType)
         Dim starts As Integer = 1
         If url Then
@@ -776,10 +774,10 @@ Module AudioGenie2Library
         Return CShort(Id3Frames(Of TagLib.Id3v2.UnknownFrame)("WXXX").Count)
     End Function
     Public Function ID3V2GetUserURLW(ByVal index As Short) As String
-        Return UserUrlField(index, True)
+        Return FrameText(Of TagLib.Id3v2.UnknownFrame)("WXXX", index, Function(f) UserUrlField(f.Data, True))
     End Function
     Public Function ID3V2GetUserURLDescriptionW(ByVal index As Short) As String
-        Return UserUrlField(index, False)
+        Return FrameText(Of TagLib.Id3v2.UnknownFrame)("WXXX", index, Function(f) UserUrlField(f.Data, False))
     End Function
     Public Function ID3V2SetUserURLW(ByVal index As Short, ByVal description As String, ByVal text As String) As Int32
         Dim encoding As TagLib.StringType = TagLib.Id3v2.Tag.DefaultEncoding
