@@ -54,14 +54,15 @@ Module VDJDB2TAGS
                         If XML_Album <> "" Then .ID3V2Album = XML_Album
                         If XML_Year <> "" Then .ID3V2Year = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = CDbl(XML_BPM)
+                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
                             ' The stored value is divided into 44100 * 60, so it is read as a
                             ' count of 44100-per-second units per beat. For example, 20000 gives
-                            ' 44100 / 20000 * 60 = 132.3 BPM. A value that CDbl cannot parse
-                            ' throws here.
+                            ' 44100 / 20000 * 60 = 132.3 BPM. The value is read and written with
+                            ' a dot as its decimal point, whatever the locale. A value that
+                            ' cannot be parsed throws here.
                             dbBmps = (44100 / dbBmps) * 60
                             dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString
+                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
                             ' Pads the rounded value to exactly two decimals: 132.3 becomes
                             ' "132.30" and 128 becomes "128.00". A value that already has two
                             ' decimals is left as it is.
@@ -101,10 +102,10 @@ Module VDJDB2TAGS
                         If XML_Album <> "" Then .WMAAlbum = XML_Album
                         If XML_Year <> "" Then .WMAYear = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = CDbl(XML_BPM)
+                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
                             dbBmps = (44100 / dbBmps) * 60
                             dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString
+                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -135,10 +136,10 @@ Module VDJDB2TAGS
                         If XML_Album <> "" Then .FLACAlbum = XML_Album
                         If XML_Year <> "" Then .FLACDate = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = CDbl(XML_BPM)
+                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
                             dbBmps = (44100 / dbBmps) * 60
                             dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString
+                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -148,6 +149,7 @@ Module VDJDB2TAGS
                             Else
                                 TAG_BPM &= ".00"
                             End If
+                            .FLACSetUserItem("BPM", TAG_BPM)
                         End If
                         If XML_Comment <> "" Then .FLACComment = XML_Comment
                         .FLACSaveChanges()
@@ -168,10 +170,10 @@ Module VDJDB2TAGS
                         If XML_Album <> "" Then .OGGAlbum = XML_Album
                         If XML_Year <> "" Then .OGGDate = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = CDbl(XML_BPM)
+                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
                             dbBmps = (44100 / dbBmps) * 60
                             dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString
+                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -201,10 +203,10 @@ Module VDJDB2TAGS
                         If XML_Album <> "" Then .APEAlbum = XML_Album
                         If XML_Year <> "" Then .APEYear = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = CDbl(XML_BPM)
+                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
                             dbBmps = (44100 / dbBmps) * 60
                             dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString
+                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -214,6 +216,7 @@ Module VDJDB2TAGS
                             Else
                                 TAG_BPM &= ".00"
                             End If
+                            .APESetUserItem("BPM", TAG_BPM)
                         End If
                         If XML_Comment <> "" Then .APEComment = XML_Comment
                         .APESaveChanges()

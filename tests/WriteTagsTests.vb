@@ -10,9 +10,16 @@ Public Class WriteTagsTests
         Dim songs As String = SongXml(Path.Combine(folder, "missing.mp3"), "Title=""Gone""") &
             SongXml(CopySample(folder, "sample.mp3", "notes.txt"), "Title=""Text""")
         For Each kind As String In kinds
-            songs &= SongXml(CopySample(folder, "sample." & kind), "Author=""Artist " & kind & """ Title=""Title " & kind & """ Genre=""House"" Album=""Album " & kind & """ Year=""2001""", "Comment " & kind, "20000")
+            songs &= SongXml(CopySample(folder, "sample." & kind), "Author=""Artist " & kind & """ Title=""Title " & kind & """ Genre=""House"" Album=""Album " & kind & """ Year=""2001""", "Comment " & kind, "20000.5")
         Next
-        WriteTags(WriteDatabase(folder, songs))
+        ' The BPM keeps its decimal point in a locale that writes a decimal comma.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            WriteTags(WriteDatabase(folder, songs))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         For Each kind As String In kinds
             Using file As TagLib.File = TagLib.File.Create(Path.Combine(folder, "sample." & kind))
