@@ -237,132 +237,140 @@ Module VDJDB2TAGS
     Public Sub Read_XML_5_T()
 
         ' Input uses file number 100. Log output goes to file number 200, which the Write Tags
-        ' button opens before each run whenever CreateLog is set. This routine closes it at the end.
+        ' button opens before each run whenever CreateLog is set. This routine closes it at the end,
+        ' or when a line throws.
         FileOpen(100, XMLFileToProcess, OpenMode.Input)
 
         If My.Settings.CreateLog = True Then Print(200, "VirtualDj DB XML File Opened Successfully!" & vbCrLf & vbCrLf)
 
-        'Process the XML file line by line
-        Do Until EOF(100)
+        Try
+            'Process the XML file line by line
+            Do Until EOF(100)
 
-            ' Resets the flag on every line, so only a line starting with one of the tags below
-            ' triggers an action. All other lines fall to Case Else. When several tests match, the
-            ' later assignment wins.
-            ProcessFlag = 0
-            ' Entities are decoded before any parsing, so the substring offsets below and the
-            ' written tag values see the literal characters.
-            LineFeed = ClearXML(LineInput(100))  'Read one Line from XML Input file
-            LineFeed = LineFeed.TrimStart
+                ' Resets the flag on every line, so only a line starting with one of the tags below
+                ' triggers an action. All other lines fall to Case Else. When several tests match, the
+                ' later assignment wins.
+                ProcessFlag = 0
+                ' Entities are decoded before any parsing, so the substring offsets below and the
+                ' written tag values see the literal characters.
+                LineFeed = ClearXML(LineInput(100))  'Read one Line from XML Input file
+                LineFeed = LineFeed.TrimStart
 
-            LineSize = LineFeed.Length
-            ' Each length test keeps Substring from throwing on short lines. A line exactly as
-            ' long as the prefix is not matched, because the tests use > rather than >=.
-            If LineSize > 5 Then If LineFeed.Substring(0, 5) = "<?xml" Then ProcessFlag = 0
-            If LineSize > 10 Then If LineFeed.Substring(0, 10) = "<VirtualDJ" Then ProcessFlag = 0
-            If LineSize > 5 Then If LineFeed.Substring(0, 5) = "<Song" Then ProcessFlag = 1
-            If LineSize > 8 Then If LineFeed.Substring(0, 8) = "<Display" Then ProcessFlag = 2
-            If LineSize > 6 Then If LineFeed.Substring(0, 6) = "<Infos" Then ProcessFlag = 0
-            ' Flag 3 expects the comment text between <Comment> and </Comment> on this one line.
-            If LineSize > 8 Then If LineFeed.Substring(0, 8) = "<Comment" Then ProcessFlag = 3
-            If LineSize > 4 Then If LineFeed.Substring(0, 4) = "<BPM" Then ProcessFlag = 4
-            If LineSize > 6 Then If LineFeed.Substring(0, 6) = "</Song" Then ProcessFlag = 5
+                LineSize = LineFeed.Length
+                ' Each length test keeps Substring from throwing on short lines. A line exactly as
+                ' long as the prefix is not matched, because the tests use > rather than >=.
+                If LineSize > 5 Then If LineFeed.Substring(0, 5) = "<?xml" Then ProcessFlag = 0
+                If LineSize > 10 Then If LineFeed.Substring(0, 10) = "<VirtualDJ" Then ProcessFlag = 0
+                If LineSize > 5 Then If LineFeed.Substring(0, 5) = "<Song" Then ProcessFlag = 1
+                If LineSize > 8 Then If LineFeed.Substring(0, 8) = "<Display" Then ProcessFlag = 2
+                If LineSize > 6 Then If LineFeed.Substring(0, 6) = "<Infos" Then ProcessFlag = 0
+                ' Flag 3 expects the comment text between <Comment> and </Comment> on this one line.
+                If LineSize > 8 Then If LineFeed.Substring(0, 8) = "<Comment" Then ProcessFlag = 3
+                If LineSize > 4 Then If LineFeed.Substring(0, 4) = "<BPM" Then ProcessFlag = 4
+                If LineSize > 6 Then If LineFeed.Substring(0, 6) = "</Song" Then ProcessFlag = 5
 
-            If LineSize > 15 Then If LineFeed.Substring(0, 15) = "<FavoriteFolder" Then ProcessFlag = 0
+                If LineSize > 15 Then If LineFeed.Substring(0, 15) = "<FavoriteFolder" Then ProcessFlag = 0
 
-            ' TakeOverFlag is not reset per line. It stays at 1 from <VirtualFolder until
-            ' </VirtualFolder, and while it is set, Song paths are not taken.
-            If LineSize > 14 Then If LineFeed.Substring(0, 14) = "<VirtualFolder" Then TakeOverFlag = 1
-            If LineSize > 15 Then If LineFeed.Substring(0, 15) = "</VirtualFolder" Then TakeOverFlag = 0
-            Select Case ProcessFlag
+                ' TakeOverFlag is not reset per line. It stays at 1 from <VirtualFolder until
+                ' </VirtualFolder, and while it is set, Song paths are not taken.
+                If LineSize > 14 Then If LineFeed.Substring(0, 14) = "<VirtualFolder" Then TakeOverFlag = 1
+                If LineSize > 15 Then If LineFeed.Substring(0, 15) = "</VirtualFolder" Then TakeOverFlag = 0
+                Select Case ProcessFlag
 
-                Case 1
-                    ' Inside a virtual folder the path is not captured. The other fields are still
-                    ' read, and </Song still calls Write_Tag with whatever path is current.
-                    If TakeOverFlag = 0 Then
-                        XML_Filepath = LineFeed
-                        ' Skips the 16 characters of <Song FilePath=" so the path starts at index
-                        ' 0. The next line cuts at the first quote. If the line has no quote,
-                        ' InStr returns 0 and Substring throws.
-                        XML_Filepath = XML_Filepath.Substring(16, XML_Filepath.Length - 16)
-                        XML_Filepath = XML_Filepath.Substring(0, InStr(XML_Filepath, """") - 1)
-                    End If
+                    Case 1
+                        ' Inside a virtual folder the path is not captured. The other fields are still
+                        ' read, and </Song still calls Write_Tag with whatever path is current.
+                        If TakeOverFlag = 0 Then
+                            XML_Filepath = LineFeed
+                            ' Skips the 16 characters of <Song FilePath=" so the path starts at index
+                            ' 0. The next line cuts at the first quote. If the line has no quote,
+                            ' InStr returns 0 and Substring throws.
+                            XML_Filepath = XML_Filepath.Substring(16, XML_Filepath.Length - 16)
+                            XML_Filepath = XML_Filepath.Substring(0, InStr(XML_Filepath, """") - 1)
+                        End If
 
 
-                Case 2
+                    Case 2
 
-                    Dim XML_APos As Integer = InStr(LineFeed, "Author")
-                    Dim XML_TPos As Integer = InStr(LineFeed, "Title")
-                    Dim XML_GPos As Integer = InStr(LineFeed, "Genre")
-                    Dim XML_LPos As Integer = InStr(LineFeed, "Album")
-                    Dim XML_YPos As Integer = InStr(LineFeed, "Year")
+                        Dim XML_APos As Integer = InStr(LineFeed, "Author")
+                        Dim XML_TPos As Integer = InStr(LineFeed, "Title")
+                        Dim XML_GPos As Integer = InStr(LineFeed, "Genre")
+                        Dim XML_LPos As Integer = InStr(LineFeed, "Album")
+                        Dim XML_YPos As Integer = InStr(LineFeed, "Year")
 
-                    If XML_APos > 0 Then
-                        XML_Author = LineFeed
-                        ' InStr is 1-based, so the attribute starts at index XML_APos - 1.
-                        ' Skipping the 8 characters of Author=" gives XML_APos + 7. Title, Genre
-                        ' and Album (7 characters with =") use +6, and Year uses +5. Each match is
-                        ' the first occurrence anywhere in the line.
-                        XML_Author = XML_Author.Substring(XML_APos + 7, XML_Author.Length - XML_APos - 7)
-                        XML_Author = XML_Author.Substring(0, InStr(XML_Author, """") - 1)
-                    End If
-                    If XML_TPos > 0 Then
-                        XML_Title = LineFeed
-                        XML_Title = XML_Title.Substring(XML_TPos + 6, XML_Title.Length - XML_TPos - 6)
-                        XML_Title = XML_Title.Substring(0, InStr(XML_Title, """") - 1)
-                    End If
-                    If XML_GPos > 0 Then
-                        XML_Genre = LineFeed
-                        XML_Genre = XML_Genre.Substring(XML_GPos + 6, XML_Genre.Length - XML_GPos - 6)
-                        XML_Genre = XML_Genre.Substring(0, InStr(XML_Genre, """") - 1)
-                    End If
-                    If XML_LPos > 0 Then
-                        XML_Album = LineFeed
-                        XML_Album = XML_Album.Substring(XML_LPos + 6, XML_Album.Length - XML_LPos - 6)
-                        XML_Album = XML_Album.Substring(0, InStr(XML_Album, """") - 1)
-                    End If
-                    If XML_YPos > 0 Then
-                        XML_Year = LineFeed
-                        XML_Year = XML_Year.Substring(XML_YPos + 5, XML_Year.Length - XML_YPos - 5)
-                        XML_Year = XML_Year.Substring(0, InStr(XML_Year, """") - 1)
-                    End If
+                        If XML_APos > 0 Then
+                            XML_Author = LineFeed
+                            ' InStr is 1-based, so the attribute starts at index XML_APos - 1.
+                            ' Skipping the 8 characters of Author=" gives XML_APos + 7. Title, Genre
+                            ' and Album (7 characters with =") use +6, and Year uses +5. Each match is
+                            ' the first occurrence anywhere in the line.
+                            XML_Author = XML_Author.Substring(XML_APos + 7, XML_Author.Length - XML_APos - 7)
+                            XML_Author = XML_Author.Substring(0, InStr(XML_Author, """") - 1)
+                        End If
+                        If XML_TPos > 0 Then
+                            XML_Title = LineFeed
+                            XML_Title = XML_Title.Substring(XML_TPos + 6, XML_Title.Length - XML_TPos - 6)
+                            XML_Title = XML_Title.Substring(0, InStr(XML_Title, """") - 1)
+                        End If
+                        If XML_GPos > 0 Then
+                            XML_Genre = LineFeed
+                            XML_Genre = XML_Genre.Substring(XML_GPos + 6, XML_Genre.Length - XML_GPos - 6)
+                            XML_Genre = XML_Genre.Substring(0, InStr(XML_Genre, """") - 1)
+                        End If
+                        If XML_LPos > 0 Then
+                            XML_Album = LineFeed
+                            XML_Album = XML_Album.Substring(XML_LPos + 6, XML_Album.Length - XML_LPos - 6)
+                            XML_Album = XML_Album.Substring(0, InStr(XML_Album, """") - 1)
+                        End If
+                        If XML_YPos > 0 Then
+                            XML_Year = LineFeed
+                            XML_Year = XML_Year.Substring(XML_YPos + 5, XML_Year.Length - XML_YPos - 5)
+                            XML_Year = XML_Year.Substring(0, InStr(XML_Year, """") - 1)
+                        End If
 
-                Case 3
+                    Case 3
 
-                    XML_Comment = LineFeed
-                    ' Removes the 9 characters of <Comment> and the 10 characters of </Comment>
-                    ' (19 in all). This only works when both tags are on the same line. A line
-                    ' shorter than 19 characters throws.
-                    XML_Comment = XML_Comment.Substring(9, XML_Comment.Length - 19)
+                        XML_Comment = LineFeed
+                        ' Removes the 9 characters of <Comment> and the 10 characters of </Comment>
+                        ' (19 in all). This only works when both tags are on the same line. A line
+                        ' shorter than 19 characters throws.
+                        XML_Comment = XML_Comment.Substring(9, XML_Comment.Length - 19)
 
-                Case 4
-                    XML_BPM = LineFeed
-                    ' Skips the 10 characters of <BPM Bpm=" and keeps the text up to the closing
-                    ' quote.
-                    XML_BPM = XML_BPM.Substring(10, XML_BPM.Length - 10)
-                    XML_BPM = XML_BPM.Substring(0, InStr(XML_BPM, """") - 1)
+                    Case 4
+                        XML_BPM = LineFeed
+                        ' Skips the 10 characters of <BPM Bpm=" and keeps the text up to the closing
+                        ' quote.
+                        XML_BPM = XML_BPM.Substring(10, XML_BPM.Length - 10)
+                        XML_BPM = XML_BPM.Substring(0, InStr(XML_BPM, """") - 1)
 
-                ' </Song ends a track record. Only here is a tag written, using the fields
-                ' collected since the previous record.
-                Case 5
-                    If My.Settings.CreateLog = True Then Print(200, "Track analyzed successfully: " & XML_Filepath & vbCrLf)
-                    Write_Tag()
+                    ' </Song ends a track record. Only here is a tag written, using the fields
+                    ' collected since the previous record.
+                    Case 5
+                        If My.Settings.CreateLog = True Then Print(200, "Track analyzed successfully: " & XML_Filepath & vbCrLf)
+                        Write_Tag()
 
-                    ' Clears every field after writing. Otherwise a track without, for example, a
-                    ' Comment line would inherit the previous track's value. Write_Tag skips empty
-                    ' fields, so the file's existing tags survive for those.
-                    XML_Album = ""
-                    XML_Author = ""
-                    XML_BPM = ""
-                    XML_Comment = ""
-                    XML_Filepath = ""
-                    XML_Genre = ""
-                    XML_Title = ""
-                    XML_Year = ""
+                        ' Clears every field after writing. Otherwise a track without, for example, a
+                        ' Comment line would inherit the previous track's value. Write_Tag skips empty
+                        ' fields, so the file's existing tags survive for those.
+                        XML_Album = ""
+                        XML_Author = ""
+                        XML_BPM = ""
+                        XML_Comment = ""
+                        XML_Filepath = ""
+                        XML_Genre = ""
+                        XML_Title = ""
+                        XML_Year = ""
 
-                Case Else
-                    'skip line
-            End Select
-        Loop
+                    Case Else
+                        'skip line
+                End Select
+            Loop
+        Catch
+            ' A line that throws ends the run. Both files are closed first, so that the next run can
+            ' open them again.
+            FileClose(100, 200)
+            Throw
+        End Try
 
         FileClose(100)
 

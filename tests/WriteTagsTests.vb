@@ -70,5 +70,12 @@ Public Class WriteTagsTests
         Using file As TagLib.File = TagLib.File.Create(listed)
             Assert.Null(file.Tag.Title)
         End Using
+
+        ' A Song line without a closing quote throws, and its run leaves no file open for the next.
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() WriteTags(WriteDatabase(folder, "<Song FilePath=broken.mp3>" & vbCrLf, "broken.xml")))
+        WriteTags(WriteDatabase(folder, SongXml(second, "Title=""Again"""), "again.xml"))
+        Using file As TagLib.File = TagLib.File.Create(second)
+            Assert.Equal("Again", file.Tag.Title)
+        End Using
     End Sub
 End Class
