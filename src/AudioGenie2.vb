@@ -67,11 +67,9 @@ Partial Public Class AudioGenie2
 
 #Region "APEExists..."
     Public Function APEExists() As Boolean
-        Dim val As Int32 = 0
-        val = APEExistsW()
         ' CBool maps 0 to False and every other Int32, for example 1 or -1, to True. Callers
         ' therefore never see which nonzero value the native side returned.
-        Return (CBool(val))
+        Return CBool(APEExistsW())
     End Function
     Public Function APEGetItemKeys() As String
         Return APEGetItemKeysW().ToString
