@@ -31,7 +31,7 @@ Module VDJDB2TAGS
     ''' method returns, so the caller moves on to the next track.
     ''' </summary>
     Public Sub Write_Tag()
-        Dim dbindexmp3 As New AudioGenie2
+        Dim audioFile As New AudioGenie2
         ' InStrRev gives the 1-based position of the last dot, which as a 0-based Substring start
         ' lands just after it. For example, "C:\a\song.MP3" has its dot at 10, and Substring(10,
         ' 3) gives "mp3". A path with no dot yields the whole lowercased path, which reaches Case
@@ -43,9 +43,9 @@ Module VDJDB2TAGS
             Case Is = "mp3"
                 If My.Computer.FileSystem.FileExists(XML_Filepath) Then
                     If My.Settings.CreateLog = True Then Print(200, "File exists: Ok!" & vbCrLf)
-                    dbindexmp3.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
+                    audioFile.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
                     If My.Settings.CreateLog = True Then Print(200, "File analyzed by AudioGenie: Ok!" & vbCrLf)
-                    With dbindexmp3
+                    With audioFile
                         ' An empty XML field leaves the corresponding tag in the file unchanged,
                         ' never blanked.
                         If XML_Author <> "" Then .ID3V2Artist = XML_Author
@@ -54,15 +54,15 @@ Module VDJDB2TAGS
                         If XML_Album <> "" Then .ID3V2Album = XML_Album
                         If XML_Year <> "" Then .ID3V2Year = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
+                            Dim dbBpm As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
                             ' The stored value is divided into 44100 * 60, so it is read as a
                             ' count of 44100-per-second units per beat. For example, 20000 gives
                             ' 44100 / 20000 * 60 = 132.3 BPM. The value is read and written with
                             ' a dot as its decimal point, whatever the locale. A value that
                             ' cannot be parsed throws here.
-                            dbBmps = (44100 / dbBmps) * 60
-                            dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
+                            dbBpm = (44100 / dbBpm) * 60
+                            dbBpm = System.Math.Round(dbBpm, 2)
+                            TAG_BPM = dbBpm.ToString(Globalization.CultureInfo.InvariantCulture)
                             ' Pads the rounded value to exactly two decimals: 132.3 becomes
                             ' "132.30" and 128 becomes "128.00". A value that already has two
                             ' decimals is left as it is.
@@ -93,19 +93,19 @@ Module VDJDB2TAGS
             Case Is = "wma"
                 If My.Computer.FileSystem.FileExists(XML_Filepath) Then
                     If My.Settings.CreateLog = True Then Print(200, "File exists: Ok!" & vbCrLf)
-                    dbindexmp3.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
+                    audioFile.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
                     If My.Settings.CreateLog = True Then Print(200, "File analyzed by AudioGenie: Ok!" & vbCrLf)
-                    With dbindexmp3
+                    With audioFile
                         If XML_Author <> "" Then .WMAArtist = XML_Author
                         If XML_Title <> "" Then .WMATitle = XML_Title
                         If XML_Genre <> "" Then .WMAGenre = XML_Genre
                         If XML_Album <> "" Then .WMAAlbum = XML_Album
                         If XML_Year <> "" Then .WMAYear = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
-                            dbBmps = (44100 / dbBmps) * 60
-                            dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
+                            Dim dbBpm As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
+                            dbBpm = (44100 / dbBpm) * 60
+                            dbBpm = System.Math.Round(dbBpm, 2)
+                            TAG_BPM = dbBpm.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -127,19 +127,19 @@ Module VDJDB2TAGS
             Case Is = "flac"
                 If My.Computer.FileSystem.FileExists(XML_Filepath) Then
                     If My.Settings.CreateLog = True Then Print(200, "File exists: Ok!" & vbCrLf)
-                    dbindexmp3.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
+                    audioFile.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
                     If My.Settings.CreateLog = True Then Print(200, "File analyzed by AudioGenie: Ok!" & vbCrLf)
-                    With dbindexmp3
+                    With audioFile
                         If XML_Author <> "" Then .FLACArtist = XML_Author
                         If XML_Title <> "" Then .FLACTitle = XML_Title
                         If XML_Genre <> "" Then .FLACGenre = XML_Genre
                         If XML_Album <> "" Then .FLACAlbum = XML_Album
                         If XML_Year <> "" Then .FLACDate = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
-                            dbBmps = (44100 / dbBmps) * 60
-                            dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
+                            Dim dbBpm As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
+                            dbBpm = (44100 / dbBpm) * 60
+                            dbBpm = System.Math.Round(dbBpm, 2)
+                            TAG_BPM = dbBpm.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -161,19 +161,19 @@ Module VDJDB2TAGS
             Case Is = "ogg"
                 If My.Computer.FileSystem.FileExists(XML_Filepath) Then
                     If My.Settings.CreateLog = True Then Print(200, "File exists: Ok!" & vbCrLf)
-                    dbindexmp3.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
+                    audioFile.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
                     If My.Settings.CreateLog = True Then Print(200, "File analyzed by AudioGenie: Ok!" & vbCrLf)
-                    With dbindexmp3
+                    With audioFile
                         If XML_Author <> "" Then .OGGArtist = XML_Author
                         If XML_Title <> "" Then .OGGTitle = XML_Title
                         If XML_Genre <> "" Then .OGGGenre = XML_Genre
                         If XML_Album <> "" Then .OGGAlbum = XML_Album
                         If XML_Year <> "" Then .OGGDate = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
-                            dbBmps = (44100 / dbBmps) * 60
-                            dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
+                            Dim dbBpm As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
+                            dbBpm = (44100 / dbBpm) * 60
+                            dbBpm = System.Math.Round(dbBpm, 2)
+                            TAG_BPM = dbBpm.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
@@ -194,19 +194,19 @@ Module VDJDB2TAGS
             Case Is = "ape"
                 If My.Computer.FileSystem.FileExists(XML_Filepath) Then
                     If My.Settings.CreateLog = True Then Print(200, "File exists: Ok!" & vbCrLf)
-                    dbindexmp3.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
+                    audioFile.AUDIOAnalyzeFile(XML_Filepath) 'open file for modification
                     If My.Settings.CreateLog = True Then Print(200, "File analyzed by AudioGenie: Ok!" & vbCrLf)
-                    With dbindexmp3
+                    With audioFile
                         If XML_Author <> "" Then .APEArtist = XML_Author
                         If XML_Title <> "" Then .APETitle = XML_Title
                         If XML_Genre <> "" Then .APEGenre = XML_Genre
                         If XML_Album <> "" Then .APEAlbum = XML_Album
                         If XML_Year <> "" Then .APEYear = XML_Year
                         If XML_BPM <> "" Then
-                            Dim dbBmps As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
-                            dbBmps = (44100 / dbBmps) * 60
-                            dbBmps = System.Math.Round(dbBmps, 2)
-                            TAG_BPM = dbBmps.ToString(Globalization.CultureInfo.InvariantCulture)
+                            Dim dbBpm As Double = Double.Parse(XML_BPM, Globalization.CultureInfo.InvariantCulture)
+                            dbBpm = (44100 / dbBpm) * 60
+                            dbBpm = System.Math.Round(dbBpm, 2)
+                            TAG_BPM = dbBpm.ToString(Globalization.CultureInfo.InvariantCulture)
                             DecimalPos = InStrRev(TAG_BPM, ".", -1)
                             If DecimalPos <> 0 Then
                                 DecimalPos = Len(TAG_BPM) - DecimalPos
